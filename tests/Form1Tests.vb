@@ -31,6 +31,11 @@ Public Class Form1Tests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>The lines written to the console so far.</summary>
+    Private Function Logged() As String()
+        Return _log.ToString().Split({Environment.NewLine}, StringSplitOptions.None)
+    End Function
+
     ''' <summary>Checks ten nodes from index first on: prefix & (index + 1) numbered from firstId.</summary>
     Private Shared Sub AssertTen(ByVal nodes As TreeNodeCollection, ByVal first As Integer, ByVal prefix As String, ByVal firstId As Integer)
         Assert.Equal(first + 10, nodes.Count)
@@ -56,7 +61,7 @@ Public Class Form1Tests
         Assert.Same(_tree.Nodes(0), _tree.SelectedNode)
         Assert.Equal("Root", _form.Controls("txtName").Text)
         Assert.Equal("1", _form.Controls("txtID").Text)
-        Assert.Contains("Sel Node = Root, ID = 1", _log.ToString())
+        Assert.Contains("Sel Node = Root, ID = 1", Logged())
     End Sub
 
     <Fact>
@@ -68,7 +73,7 @@ Public Class Form1Tests
         _tree.SelectedNode = root.Nodes(2)
         AddNodes()
         AssertTen(root.Nodes(2).Nodes, 0, "Root\1-3\3-", 12)
-        Assert.Contains("Index = 2, Parent = Root", _log.ToString())
+        Assert.Contains("Index = 2, Parent = Root", Logged())
         _tree.SelectedNode = root
         AddNodes()
         AssertTen(root.Nodes, 10, "Root\1-", 22)
@@ -81,7 +86,7 @@ Public Class Form1Tests
         _tree.SelectedNode = _tree.Nodes(0).Nodes(4)
         Assert.Equal("Root\1-5", _form.Controls("txtName").Text)
         Assert.Equal("6", _form.Controls("txtID").Text)
-        Assert.Contains("Sel Node = Root\1-5, ID = 6", _log.ToString())
+        Assert.Contains("Sel Node = Root\1-5, ID = 6", Logged())
     End Sub
 
     <Fact>
@@ -101,7 +106,7 @@ Public Class Form1Tests
         End While
         For Each name As String In {"HandleCreated", "MouseDown", "MouseUp", "Click", "MouseWheel", "KeyDown", "KeyPress", "KeyUp",
                                     "BeforeCollapse", "AfterCollapse", "BeforeExpand", "AfterExpand"}
-            Assert.Contains("tvwDialog_" & name & Environment.NewLine, _log.ToString())
+            Assert.Contains("tvwDialog_" & name, Logged())
         Next
     End Sub
 End Class
