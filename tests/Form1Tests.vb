@@ -45,6 +45,13 @@ Public Class Form1Tests
         Next
     End Sub
 
+    ''' <summary>Checks that the two boxes and the console show this node as the selected one.</summary>
+    Private Sub AssertShown(ByVal text As String, ByVal id As Integer)
+        Assert.Equal(text, _form.Controls("txtName").Text)
+        Assert.Equal(CStr(id), _form.Controls("txtID").Text)
+        Assert.Contains(String.Format("Sel Node = {0}, ID = {1}", text, id), Logged())
+    End Sub
+
     <Fact>
     Public Sub WindowOpensWithTreeLeftOfControlsAndThreeImages()
         Assert.True(_form.Visible)
@@ -59,9 +66,7 @@ Public Class Form1Tests
         AddNodes()
         Assert.Equal(1, _tree.GetNodeCount(True))
         Assert.Same(_tree.Nodes(0), _tree.SelectedNode)
-        Assert.Equal("Root", _form.Controls("txtName").Text)
-        Assert.Equal("1", _form.Controls("txtID").Text)
-        Assert.Contains("Sel Node = Root, ID = 1", Logged())
+        AssertShown("Root", 1)
     End Sub
 
     <Fact>
@@ -84,9 +89,7 @@ Public Class Form1Tests
         AddNodes()
         AddNodes()
         _tree.SelectedNode = _tree.Nodes(0).Nodes(4)
-        Assert.Equal("Root\1-5", _form.Controls("txtName").Text)
-        Assert.Equal("6", _form.Controls("txtID").Text)
-        Assert.Contains("Sel Node = Root\1-5, ID = 6", Logged())
+        AssertShown("Root\1-5", 6)
     End Sub
 
     <Fact>
